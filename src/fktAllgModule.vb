@@ -162,7 +162,7 @@ Module fktAllgModule
 	''' </summary>
 	Private Function TextKeyCode(ByVal svChar As String) As Integer
 		Dim intScan As Short
-		intScan = VkKeyScan(CByte(Asc(svChar)))
+		intScan = VkKeyScan(CByte(AscW(svChar)))
 		If intScan = -1 Then Err.Raise(5, , "No key types " & svChar)
 		TextKeyCode = intScan
 	End Function
