@@ -97,6 +97,8 @@ Public Class CloseAllWindowsTests
 		Assert.That(ImaGetRegistryLocalSTR("Software\EvteRio\Common\Part3", "StartingR3", ""), [Is].Not.Empty)
 		Assert.That(bGLObLicenseExpired, [Is].False)
 		Assert.That(Main.NotifyIconCAW.Visible)
+		Assert.That(Lang(25), Does.Contain("V" & Main.AppVersion & vbCr), "About box")
+		Assert.That(Main.Text, Does.EndWith(" V" & Main.AppVersion.TrimEnd()), "About box version differs from the title's")
 	End Sub
 
 	<Test>
@@ -207,17 +209,29 @@ Public Class CloseAllWindowsTests
 		target.Close()
 	End Sub
 
+	''' <summary>The running xedit processes with their command lines; a process that exits meanwhile is skipped.</summary>
+	Private Shared Function Editors() As Dictionary(Of Process, String)
+		Editors = New Dictionary(Of Process, String)
+		For Each p As Process In Process.GetProcesses()
+			Try
+				' Mono names a child started through a script by its full path, e.g. /usr/bin/xedit.
+				If p.ProcessName.EndsWith("xedit") Then Editors.Add(p, IO.File.ReadAllText("/proc/" & p.Id & "/cmdline"))
+			Catch ex As Exception
+			End Try
+		Next
+	End Function
+
 	<Test>
 	Public Sub SetWindowsFilterAndHelpOpenTheirFiles()
-		' Mono names a child started through a script by its full path, e.g. /usr/bin/xedit.
-		Dim editors As Func(Of Process()) = Function() Array.FindAll(Process.GetProcesses(), Function(p) p.ProcessName.EndsWith("xedit"))
-		Dim before As Integer = editors().Length
+		Dim before As Integer = Editors.Count
 		Main.mPopSetWindowsFilter_Click(Nothing, EventArgs.Empty)
 		Main.mPopHelp_Click(Nothing, EventArgs.Empty)
-		Assert.That(Pump(Function() editors().Length = before + 2), "notepad/Write did not open xedit")
-		For Each editor As Process In editors()
+		Assert.That(Pump(Function() Editors.Count = before + 2), "notepad/Write did not open xedit")
+		Dim opened As String = String.Join(" ", Editors.Values)
+		For Each editor As Process In Editors.Keys
 			editor.Kill()
 		Next
+		Assert.That(opened, Does.Contain("/WindowsFilter.txt").And.Contain("/CloseAllWindowsEN.doc"))
 	End Sub
 
 	<Test>
