@@ -227,11 +227,11 @@ Public Class CloseAllWindowsTests
 		Main.mPopSetWindowsFilter_Click(Nothing, EventArgs.Empty)
 		Main.mPopHelp_Click(Nothing, EventArgs.Empty)
 		Assert.That(Pump(Function() Editors.Count = before + 2), "notepad/Write did not open xedit")
-		Dim opened As String = String.Join(" ", Editors.Values)
-		For Each editor As Process In Editors.Keys
+		Dim opened As Dictionary(Of Process, String) = Editors()
+		For Each editor As Process In opened.Keys
 			editor.Kill()
 		Next
-		Assert.That(opened, Does.Contain("/WindowsFilter.txt").And.Contain("/CloseAllWindowsEN.doc"))
+		Assert.That(String.Join(" ", opened.Values), Does.Contain("/WindowsFilter.txt").And.Contain("/CloseAllWindowsEN.doc"))
 	End Sub
 
 	<Test>
