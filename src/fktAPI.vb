@@ -126,7 +126,7 @@ Module fktAPI
 	Public Const CSIDL_APPDATA As Short = &H1As
 	Public Const CSIDL_BITBUCKET As Short = &HAs
 	Public Const CSIDL_COMMON_ADMINTOOLS As Short = &H2Fs
-	Public Const CSIDL_COMMON_ALTSTARTUP As Short = &H1Ds
+	Public Const CSIDL_COMMON_ALTSTARTUP As Short = &H1Es
 	Public Const CSIDL_COMMON_APPDATA As Short = &H23s
 	Public Const CSIDL_COMMON_DESKTOPDIRECTORY As Short = &H19s
 	Public Const CSIDL_COMMON_DOCUMENTS As Short = &H2Es

@@ -53,8 +53,8 @@ Friend Class frmHotkeys
 		bMOdCawAlt = fktAllgModule.AppGetSettingBoolean("Settings", "CawAlt", CStr(True))
 		bMOdCawShift = fktAllgModule.AppGetSettingBoolean("Settings", "CawShift", CStr(True))
 		
-		' CShort throws on stored text that is not a number or is above 32767.
-		intMOdDelayTime = CShort(fktAllgModule.AppGetSettingString("Settings", "Delay", CStr(300)))
+		' Stored text that is not a whole number from -32768 to 32767 falls back to the 300 default.
+		If Not Short.TryParse(fktAllgModule.AppGetSettingString("Settings", "Delay", CStr(300)), intMOdDelayTime) Then intMOdDelayTime = 300
 		
 		bMOdHotkeysActivated = fktAllgModule.AppGetSettingBoolean("Settings", "HotkeysActivated", CStr(False))
 		svMOdCawHotKeyLetter = fktAllgModule.AppGetSettingString("Settings", "CawHotKeyLetter", "F12")
@@ -89,7 +89,8 @@ Friend Class frmHotkeys
 		Call fktAllgModule.AppSaveSetting("Settings", "CawHotKeyLetter", cmbCawHotkeyLetter.Text)
 		Call fktAllgModule.AppSaveSetting("Settings", "CcHotKeyLetter", cmbCcHotkeyLetter.Text)
 		
-		Call fktAllgModule.AppSaveSetting("Settings", "Delay", txtDelay.Text)
+		' Text that is not a whole number from -32768 to 32767 is not saved, so the saved delay stays.
+		If Short.TryParse(txtDelay.Text, Nothing) Then Call fktAllgModule.AppSaveSetting("Settings", "Delay", txtDelay.Text)
 		
 	End Sub
 	

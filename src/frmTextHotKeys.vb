@@ -21,9 +21,9 @@ Friend Class frmTextHotKeys
         svKeyAssignmentTextFile = txtMacroFile.Text
         Dim memText As Boolean
         memText = False
-        ' With the #X5# marker, Mid drops the first four characters. Here + ^ and % stay
-        ' unescaped, so they act as SendKeys modifiers instead of being typed.
-        If InStr(UCase(svKeyAssignmentTextFile), "#X5#") <> False Then
+        ' With the #X5# marker at the start, Mid drops it. Here + ^ and % stay unescaped, so they
+        ' act as SendKeys modifiers instead of being typed.
+        If InStr(UCase(svKeyAssignmentTextFile), "#X5#") = 1 Then
             svKeyAssignmentTextFile = Mid(svKeyAssignmentTextFile, 5)
             memText = True
         End If
@@ -137,7 +137,8 @@ Friend Class frmTextHotKeys
         chkShift.CheckState = IIf(asKeyAssignmentChars(1) = TXT_NOT_SELECTED, CheckState.Unchecked, CheckState.Checked)
         chkAlt.CheckState = IIf(asKeyAssignmentChars(2) = TXT_NOT_SELECTED, CheckState.Unchecked, CheckState.Checked)
         cbxChar.Text = asKeyAssignmentChars(3)
-        txtMacroFile.Text = asKeyAssignmentChars(4)
+        ' Undoes the escapes that cmdAdd_Click adds, so adding the entry again does not escape twice.
+        txtMacroFile.Text = Regex.Replace(asKeyAssignmentChars(4), "\{([+^%~()[\]])\}", "$1")
 
         On Error GoTo 0
 
@@ -195,9 +196,9 @@ LeaveFunction:
             Do While file1.Peek() >= 0 'while not EOF
                 sv = file1.ReadLine()
                 If sv <> "" Then
-                    ' WriteLine wraps each entry in double quotes, and this strips them. So a
-                    ' double quote typed in the text does not survive a save and reload.
-                    sv = Replace(sv, """", "")
+                    ' WriteLine wraps each entry in double quotes and doubles the ones in the
+                    ' text; this undoes both.
+                    sv = Replace(Regex.Replace(sv, "^""|""$", ""), """""", """")
                     lstKeyAssignments.Items.Add(sv)
                 End If
             Loop
@@ -252,13 +253,13 @@ ErrorMeldung:
                 vImZeichen = 1
                 vImTextPos = 1
                 vImText = file1.ReadLine()
-                vImText = Replace(CType(vImText, String), """", "")
+                vImText = Replace(Regex.Replace(CType(vImText, String), "^""|""$", ""), """""", """")
                 If vImText <> "" Then
-                    ' Modifier bits: SHIFT = 1, CTRL = 2, ALT = 4, stored with Str, so CTRL+ALT
-                    ' gives " 6".
-                    If InStr(CType(vImText, String), "CTRL") Then intZ = intZ + 2
-                    If InStr(CType(vImText, String), "SHIFT") Then intZ = intZ + 1
-                    If InStr(CType(vImText, String), "ALT") Then intZ = intZ + 4
+                    ' Modifier bits from the first three fields: SHIFT = 1, CTRL = 2, ALT = 4,
+                    ' stored with Str, so CTRL+ALT gives " 6".
+                    If Split(CType(vImText, String), vbTab)(0) = "CTRL" Then intZ = intZ + 2
+                    If Split(CType(vImText, String), vbTab)(1) = "SHIFT" Then intZ = intZ + 1
+                    If Split(CType(vImText, String), vbTab)(2) = "ALT" Then intZ = intZ + 4
                     ' After this loop vImZeichen is the position of the fourth tab. Everything
                     ' after it is the text to type.
                     For shFreeFileHandle = 1 To 4

@@ -64,7 +64,7 @@ Public Class CloseAllWindowsTests
 	End Sub
 
 	''' <summary>Sets both hotkeys to Ctrl+Alt+Shift (F12 close all, F11 clean clipboard) in the dialog.</summary>
-	Private Shared Sub ApplyHotkeys(ByVal activated As Boolean)
+	Private Shared Sub ApplyHotkeys(ByVal activated As Boolean, Optional ByVal delay As String = "50")
 		With Forms.frmHotkeys
 			.Show()
 			For Each box As CheckBox In { .chkCawCtrl, .chkCawAlt, .chkCawShift, .chkCcCtrl, .chkCcAlt, .chkCcShift}
@@ -73,7 +73,7 @@ Public Class CloseAllWindowsTests
 			.chkHotkeysActivated.Checked = activated
 			.cmbCawHotkeyLetter.Text = "F12"
 			.cmbCcHotkeyLetter.Text = "F11"
-			.txtDelay.Text = "50"
+			.txtDelay.Text = delay
 			.cmdApply.PerformClick()
 			.Hide()
 		End With
@@ -143,7 +143,11 @@ Public Class CloseAllWindowsTests
 
 	<Test>
 	Public Sub HotkeysDialogSavesSettingsThatARestartReadsBack()
+		AppSaveSetting("Settings", "Delay", "99999")
+		Forms.frmHotkeys.RestoreGlobalsFromRegistry()
+		Assert.That(Forms.frmHotkeys.intMOdDelayTime, [Is].EqualTo(300), "a stored delay above 32767")
 		ApplyHotkeys(True)
+		ApplyHotkeys(True, "abc")
 		Forms.frmHotkeys.RestoreGlobalsFromRegistry()
 		With Forms.frmHotkeys
 			Assert.That(.intGMOdCawCtrlAltShift, [Is].EqualTo(7))
@@ -164,23 +168,28 @@ Public Class CloseAllWindowsTests
 			.chkShift.Checked = False
 			.chkAlt.Checked = True
 			.cbxChar.Text = "F5"
-			.txtMacroFile.Text = "a+b(c)"
+			.txtMacroFile.Text = "a+""b""(c)"
 			.cmdAdd.PerformClick()
 			.chkShift.Checked = True
 			.cbxChar.Text = "F6"
 			.txtMacroFile.Text = "#X5#+a~"
+			.cmdAdd.PerformClick()
+			.lstKeyAssignments.SelectedIndex = 0
+			.cbxChar.Text = "F7"
 			.cmdAdd.PerformClick()
 			.cmdApply.PerformClick()
 			.Hide()
 		End With
 		Assert.That(arrGLObTextHotKeys(1, 1), [Is].EqualTo(" 6"))
 		Assert.That(arrGLObTextHotKeys(2, 1), [Is].EqualTo("F5"))
-		Assert.That(arrGLObTextHotKeys(3, 1), [Is].EqualTo("a{+}b{(}c{)}"))
+		Assert.That(arrGLObTextHotKeys(3, 1), [Is].EqualTo("a{+}""b""{(}c{)}"))
 		Assert.That(arrGLObTextHotKeys(1, 2), [Is].EqualTo(" 7"))
 		Assert.That(arrGLObTextHotKeys(3, 2), [Is].EqualTo("+a{~}"))
-		Assert.That(arrGLObTextHotKeys(3, 3), [Is].Null)
+		Assert.That(arrGLObTextHotKeys(3, 3), [Is].EqualTo(arrGLObTextHotKeys(3, 1)), "the selected entry added again")
+		Assert.That(arrGLObTextHotKeys(3, 4), [Is].Null)
 		Forms.frmTextHotKeys.KeyAssignmentsLoad()
-		Assert.That(Forms.frmTextHotKeys.lstKeyAssignments.Items.Count, [Is].EqualTo(2))
+		Assert.That(Forms.frmTextHotKeys.lstKeyAssignments.Items.Count, [Is].EqualTo(3))
+		Assert.That(Forms.frmTextHotKeys.lstKeyAssignments.Items(0), Does.EndWith(vbTab & "a{+}""b""{(}c{)}"))
 	End Sub
 
 	<Test>
