@@ -251,10 +251,10 @@ Friend Class frmCloseAllWindows
              System.Windows.Forms.Application.DoEvents()
         Next vLoop2
 
-        ' GetWindow with 4 (GW_OWNER) gets the form's owner window, and ShowWindow with 0
-        ' (SW_HIDE) hides it.
-        hdlWndChild = GetWindow(Me.Handle.ToInt32, 4)
-        retval = ShowWindow(hdlWndChild, 0)
+        ' GetWindow with GW_OWNER gets the form's owner window, and ShowWindow with SW_HIDE hides
+        ' it.
+        hdlWndChild = GetWindow(Me.Handle.ToInt32, GW_OWNER)
+        retval = ShowWindow(hdlWndChild, SW_HIDE)
     End Sub
 
 
@@ -290,9 +290,9 @@ Friend Class frmCloseAllWindows
             System.Windows.Forms.Application.DoEvents()
             MySleep(frmHotkeys.intMOdDelayTime)
             System.Windows.Forms.Application.DoEvents()
-            ' Posts 16 (WM_CLOSE) without waiting for the window to close. The configured delay
+            ' Posts WM_CLOSE without waiting for the window to close. The configured delay
             ' spaces out the requests, and DoEvents keeps the tray responsive meanwhile.
-            vlngRetVal = PostMessage(CType(arWindows(CInt(vLoop3)), IntPtr), 16, CType(0, IntPtr), CType(0, IntPtr))
+            vlngRetVal = PostMessage(CType(arWindows(CInt(vLoop3)), IntPtr), WM_CLOSE, CType(0, IntPtr), CType(0, IntPtr))
             System.Windows.Forms.Application.DoEvents()
         Next vLoop3
 
@@ -376,7 +376,7 @@ Friend Class frmCloseAllWindows
         Else
             mpopAutostart.Checked = True
 
-            ImaCreateNewKey("Software\Microsoft\Windows\CurrentVersion\Run", &H80000001)
+            ImaCreateNewKey("Software\Microsoft\Windows\CurrentVersion\Run", HKEY_CURRENT_USER)
             varRegKey = "Software\Microsoft\Windows\CurrentVersion\Run"
             varRegName = "CloseAllWindows"
             ' The path is quoted so that a program folder containing spaces still starts
@@ -675,19 +675,18 @@ errHandlerHelp48z7:
         ' Blocks the hook while snippet text is typed here.
         bModBlockKeysDuringTextOutput = True
 
-        ' GetKeyState is negative while a key is held. The loop waits until Shift (16), Ctrl (17)
-        ' and Alt (18) are all released, so the typed text is not combined with the hotkey's
-        ' modifiers.
+        ' GetKeyState is negative while a key is held. The loop waits until Shift, Ctrl and Alt
+        ' are all released, so the typed text is not combined with the hotkey's modifiers.
         Do
             'wegen selbem KeyCode für rechte und linke Tasten muß auch KeyState abgefragt werden:
 
-            vKeyState = GetKeyState(16)
+            vKeyState = GetKeyState(VK_SHIFT)
             System.Windows.Forms.Application.DoEvents()
 
-            vKeyStateCTRL = GetKeyState(17)
+            vKeyStateCTRL = GetKeyState(VK_CONTROL)
             System.Windows.Forms.Application.DoEvents()
 
-            vKeyStateALT = GetKeyState(18)
+            vKeyStateALT = GetKeyState(VK_MENU)
 
             '< 0 bedeutet dass die Taste noch gedrückt ist
             '(weiß nicht warum das so ist, Microsoft...)
