@@ -47,7 +47,6 @@ Friend Class frmCloseAllWindows
 
 
         Dim hdlWndChild As Integer
-        Dim retval As Integer
         Dim vAppDataAW As String
         Dim vAppDataCommonAW As String
         Dim varLicenseDate As Object
@@ -57,9 +56,6 @@ Friend Class frmCloseAllWindows
         Dim varSetDate As String
         Dim varValue As String
         Dim varValueStr As String
-        Dim ASetting1 As String
-        Dim ASetting2 As String
-        Dim ASetting3 As String
         Dim strFileName As String
         Dim strFoundFile As String
         Dim strErrorMessage As String
@@ -197,19 +193,16 @@ Friend Class frmCloseAllWindows
         'Default-Flags
         CopyOriginalFilesIfNeeded()
 
-        ASetting1 = "Settings"
-        ASetting2 = "CloseAllWindows"
-        ASetting3 = "1"
-        varRegName = AppGetSettingString(ASetting1, ASetting2, ASetting3)
+        varValue = AppGetSettingString("Settings", "CloseAllWindows", "1")
         ' Older settings may hold a boolean as text, such as "True" or the German "Wahr"; both are
         ' normalised to "1" and written back.
-        If UCase(varRegName) = "WAHR" Or UCase(varRegName) = "TRUE" Then varRegName = "1"
-        If varRegName = "1" Then
+        If UCase(varValue) = "WAHR" Or UCase(varValue) = "TRUE" Then varValue = "1"
+        If varValue = "1" Then
             bMOdCloseAllWin = True
         Else
             bMOdCloseAllWin = False
         End If
-        AppSaveSetting("Settings", "CloseAllWindows", varRegName)
+        AppSaveSetting("Settings", "CloseAllWindows", varValue)
 
         If bMOdCloseAllWin Then
             mPopDefaultCloseAllWin.Checked = True
@@ -231,20 +224,16 @@ Friend Class frmCloseAllWindows
             ActivateHotkey()
         End If
 
-        ASetting1 = "Software\Microsoft\Windows\CurrentVersion\Run"
-        ASetting2 = "CloseAllWindows"
-        ASetting3 = ""
-
         ' Autostart counts as on when the Run value is non-empty; turning it off writes an empty
         ' string, which this test also treats as off.
-        If ImaGetRegistryLocalSTR(ASetting1, ASetting2, ASetting3) = "" Then
+        If ImaGetRegistryLocalSTR("Software\Microsoft\Windows\CurrentVersion\Run", "CloseAllWindows", "") = "" Then
             mpopAutostart.Checked = False
         Else
             mpopAutostart.Checked = True
         End If
 
 
-        Dim vLoop2 As Object
+        Dim vLoop2 As Integer
 
         ' Processes pending window messages ten times before the owner window is hidden.
         For vLoop2 = 1 To 10
@@ -254,7 +243,7 @@ Friend Class frmCloseAllWindows
         ' GetWindow with GW_OWNER gets the form's owner window, and ShowWindow with SW_HIDE hides
         ' it.
         hdlWndChild = GetWindow(Me.Handle.ToInt32, GW_OWNER)
-        retval = ShowWindow(hdlWndChild, SW_HIDE)
+        Call ShowWindow(hdlWndChild, SW_HIDE)
     End Sub
 
 
@@ -283,8 +272,7 @@ Friend Class frmCloseAllWindows
         lngGLObCountWindows = 0
         Call EnumWindows(AddressOf EnumWindowsCallBack, 0)
 
-        Dim vLoop3 As Object
-        Dim vlngRetVal As Object
+        Dim vLoop3 As Integer
 
         For vLoop3 = 1 To lngGLObCountWindows
             System.Windows.Forms.Application.DoEvents()
@@ -292,7 +280,7 @@ Friend Class frmCloseAllWindows
             System.Windows.Forms.Application.DoEvents()
             ' Posts WM_CLOSE without waiting for the window to close. The configured delay
             ' spaces out the requests, and DoEvents keeps the tray responsive meanwhile.
-            vlngRetVal = PostMessage(CType(arWindows(CInt(vLoop3)), IntPtr), WM_CLOSE, CType(0, IntPtr), CType(0, IntPtr))
+            Call PostMessage(CType(arWindows(vLoop3), IntPtr), WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
             System.Windows.Forms.Application.DoEvents()
         Next vLoop3
 
@@ -318,15 +306,10 @@ Friend Class frmCloseAllWindows
     End Sub
 
     Public Sub mPopDefaultCleanClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mPopDefaultCleanClipboard.Click
-        Dim strRegName As String
-        Dim strRegContent As String
-
         bMOdCloseAllWin = False
 
-        strRegName = "Settings"
-        strRegContent = "CloseAllWindows"
         ' Persists "0" under Settings/CloseAllWindows, which Load reads back at the next start.
-        AppSaveSetting(strRegName, strRegContent, "0")
+        AppSaveSetting("Settings", "CloseAllWindows", "0")
         mPopDefaultCleanClipboard.Checked = True
         mPopDefaultCloseAllWin.Checked = False
         Me.NotifyIconCAW.Text = Lang(12)
@@ -335,14 +318,9 @@ Friend Class frmCloseAllWindows
     End Sub
 
     Public Sub mPopDefaultCloseAllWin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mPopDefaultCloseAllWin.Click
-        Dim strRegName As String
-        Dim strRegContent As String
-
         bMOdCloseAllWin = True
-        strRegName = "Settings"
-        strRegContent = "CloseAllWindows"
         ' Persists "1", which Load reads back as close-all mode.
-        AppSaveSetting(strRegName, strRegContent, "1")
+        AppSaveSetting("Settings", "CloseAllWindows", "1")
         mPopDefaultCloseAllWin.Checked = True
         mPopDefaultCleanClipboard.Checked = False
         Me.NotifyIconCAW.Text = Lang(8)
@@ -350,39 +328,25 @@ Friend Class frmCloseAllWindows
     End Sub
 
     Public Sub mPopSetWindowsFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mPopSetWindowsFilter.Click
-        Dim svGLObPathAppDataFilter As String
-
-        svGLObPathAppDataFilter = svGLObPathAppData & "\WindowsFilter.txt"
         ' Opens the filter file in the settings folder chosen during Load.
-        OpenFileInNotepad(svGLObPathAppDataFilter)
+        OpenFileInNotepad(svGLObPathAppData & "\WindowsFilter.txt")
 
     End Sub
 
 
     Public Sub mpopAutostart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mpopAutostart.Click
-        Dim varRegName As String
-        Dim varRegKey As String
-        Dim varValue As String
-
-
         If mpopAutostart.Checked Then
             mpopAutostart.Checked = False
 
-            varRegKey = "Software\Microsoft\Windows\CurrentVersion\Run"
-            varRegName = "CloseAllWindows"
-            varValue = ""
-            ImaSetRegistryLocal(varRegKey, varRegName, varValue)
+            ImaSetRegistryLocal("Software\Microsoft\Windows\CurrentVersion\Run", "CloseAllWindows", "")
 
         Else
             mpopAutostart.Checked = True
 
             ImaCreateNewKey("Software\Microsoft\Windows\CurrentVersion\Run", HKEY_CURRENT_USER)
-            varRegKey = "Software\Microsoft\Windows\CurrentVersion\Run"
-            varRegName = "CloseAllWindows"
             ' The path is quoted so that a program folder containing spaces still starts
             ' correctly.
-            varValue = """" & My.Application.Info.DirectoryPath & "\CloseAllWindows.exe" & """"
-            ImaSetRegistryLocal(varRegKey, varRegName, varValue)
+            ImaSetRegistryLocal("Software\Microsoft\Windows\CurrentVersion\Run", "CloseAllWindows", """" & My.Application.Info.DirectoryPath & "\CloseAllWindows.exe" & """")
         End If
 
     End Sub
@@ -394,7 +358,6 @@ Friend Class frmCloseAllWindows
     End Sub
 
     Public Sub mPopHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mPopHelp.Click
-        Dim vShell As Object
         Dim cmd As String
 
 
@@ -404,7 +367,7 @@ Friend Class frmCloseAllWindows
 
 
         On Error GoTo errHandlerHelp48z7
-        vShell = Shell(cmd, AppWinStyle.NormalFocus)
+        Shell(cmd, AppWinStyle.NormalFocus)
         On Error GoTo 0
         Exit Sub
 errHandlerHelp48z7:
@@ -499,14 +462,12 @@ errHandlerHelp48z7:
     Public Sub CleanClipboard()
         Dim vLoop2 As Integer
         Dim vPMeldung As String
-        Dim vPWindows As String
 
         If bGLObLicenseExpired Then
             Show30DaysWarning()
             Exit Sub
         End If
 
-        vPWindows = ""
 
 
         vPMeldung = My.Computer.Clipboard.GetText
@@ -668,7 +629,7 @@ errHandlerHelp48z7:
         Dim vKeyStateCTRL As Object, vKeyStateALT As Object
         Dim vKeyState As Object, varSuccess As Boolean
 
-        varSuccess = CBool("False")
+        varSuccess = False
 
         ' Disabled first so that each hotkey types its snippet only once.
         Timer1.Enabled = False
@@ -755,7 +716,7 @@ ErrorChecked:
             If Not fileName = "" Then
                 ' The buffer has one extra character for the terminating null, which is cut off
                 ' afterwards.
-                sWindow = Space(CInt(GetWindowTextLength(hwnd) + 1))
+                sWindow = Space(GetWindowTextLength(hwnd) + 1)
                 Call GetWindowText(CInt(hwnd), sWindow, Len(sWindow))
                 sWindow = Strings.Left(sWindow, Len(sWindow) - 1) 'Strip Null char
 
