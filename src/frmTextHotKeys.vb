@@ -11,8 +11,8 @@ Friend Class frmTextHotKeys
     Private bMOdDoNotCheckKeyAssignments As Boolean
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
         ' add a new key assignment if the pressed keys and the macro file are not empty
-        Dim asKeyAssignmentChars, vKeyAssignmentCtrl, vKeyAssignmentAlt As Object
-        Dim vKeyAssignmentShift, vKeyAssignmentText As Object
+        Dim vKeyAssignmentCtrl, vKeyAssignmentAlt As Object
+        Dim vKeyAssignmentShift As Object
         Dim svKeyAssignment, svKeyAssignmentTextFile As String
 
         If Not ValidateDialog() Then Exit Sub
@@ -114,10 +114,6 @@ Friend Class frmTextHotKeys
         bMOdFormDirty = False
 
         UpdateForm()
-    End Sub
-
-    Private Sub lblInfo_Click()
-
     End Sub
 
     Private Sub lstKeyAssignments_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstKeyAssignments.SelectedIndexChanged
@@ -229,16 +225,15 @@ ErrorMeldung:
     End Sub
 
     Public Sub ReadMacroHotKeysToArray()
-        Dim shFreeFileHandle, intZ As Short
-        Dim svMacroHotKeysTextFile, svTyp, memtext As String
-        Dim vImZeichen, vAktZeichen, vImText, vImTextPos As Object
+        Dim intTab, intZ As Short
+        Dim svMacroHotKeysTextFile, svTyp, memtext, vImText As String
+        Dim vImZeichen, vAktZeile, vImTextPos As Integer
 
         ' Rebuilt on every call, so rows from an earlier load never survive. Row n holds the nth
         ' line of the file (empty lines still use up an index), and row 0 is never filled.
         ReDim fktVariablen.arrGLObTextHotKeys(3, 1000)
         vImZeichen = 1
-        vAktZeichen = 0
-        shFreeFileHandle = FreeFile()
+        vAktZeile = 0
 
         ' Datei lesen und die Makros einsetzen
         svMacroHotKeysTextFile = fktVariablen.svGLObPathAppData & "\TextHotKeys.txt"
@@ -248,21 +243,21 @@ ErrorMeldung:
             file1 = New System.IO.StreamReader(svMacroHotKeysTextFile, System.Text.Encoding.Default)
             While file1.Peek() <> -1
                 On Error Resume Next
-                vAktZeichen = vAktZeichen + 1
+                vAktZeile = vAktZeile + 1
                 intZ = 0
                 vImZeichen = 1
                 vImTextPos = 1
                 vImText = file1.ReadLine()
-                vImText = Replace(Regex.Replace(CType(vImText, String), "^""|""$", ""), """""", """")
+                vImText = Replace(Regex.Replace(vImText, "^""|""$", ""), """""", """")
                 If vImText <> "" Then
                     ' Modifier bits from the first three fields: SHIFT = 1, CTRL = 2, ALT = 4,
                     ' stored with Str, so CTRL+ALT gives " 6".
-                    If Split(CType(vImText, String), vbTab)(0) = "CTRL" Then intZ = intZ + 2
-                    If Split(CType(vImText, String), vbTab)(1) = "SHIFT" Then intZ = intZ + 1
-                    If Split(CType(vImText, String), vbTab)(2) = "ALT" Then intZ = intZ + 4
+                    If Split(vImText, vbTab)(0) = "CTRL" Then intZ = intZ + 2
+                    If Split(vImText, vbTab)(1) = "SHIFT" Then intZ = intZ + 1
+                    If Split(vImText, vbTab)(2) = "ALT" Then intZ = intZ + 4
                     ' After this loop vImZeichen is the position of the fourth tab. Everything
                     ' after it is the text to type.
-                    For shFreeFileHandle = 1 To 4
+                    For intTab = 1 To 4
                         vImZeichen = InStr(vImZeichen + 1, vImText, vbTab)
                     Next
                     svTyp = Mid(vImText, vImZeichen + 1)
@@ -270,13 +265,13 @@ ErrorMeldung:
                     ' lies between the third and fourth tabs. For
                     ' "CTRL<tab>-<tab>ALT<tab>F5<tab>hi" this gives intZ 6, memtext "F5" and svTyp
                     ' "hi".
-                    For shFreeFileHandle = 1 To 3
-                        vImTextPos = InStr(vImTextPos + 1, CType(vImText, String), vbTab)
+                    For intTab = 1 To 3
+                        vImTextPos = InStr(vImTextPos + 1, vImText, vbTab)
                     Next
-                    memtext = Trim(Mid(CType(vImText, String), CType(vImTextPos + 1, Integer), CType(vImZeichen - vImTextPos - 1, Integer)))
-                    fktVariablen.arrGLObTextHotKeys(1, CType(vAktZeichen, Integer)) = Str(intZ)
-                    fktVariablen.arrGLObTextHotKeys(2, CType(vAktZeichen, Integer)) = memtext
-                    fktVariablen.arrGLObTextHotKeys(3, CType(vAktZeichen, Integer)) = svTyp
+                    memtext = Trim(Mid(vImText, vImTextPos + 1, vImZeichen - vImTextPos - 1))
+                    fktVariablen.arrGLObTextHotKeys(1, vAktZeile) = Str(intZ)
+                    fktVariablen.arrGLObTextHotKeys(2, vAktZeile) = memtext
+                    fktVariablen.arrGLObTextHotKeys(3, vAktZeile) = svTyp
                 End If
                 On Error GoTo 0
             End While
