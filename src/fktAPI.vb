@@ -194,7 +194,7 @@ Module fktAPI
 	''' The low byte is the virtual-key code and the high byte the shift state (1 Shift, 2 Ctrl, 4
 	''' Alt). The result is -1 when no key produces the character.
 	''' </summary>
-	Public Declare Function VkKeyScan Lib "USER32" Alias "VkKeyScanA" (ByVal cChar_Renamed As Byte) As Short
+	Public Declare Function VkKeyScan Lib "USER32" Alias "VkKeyScanA" (ByVal ch As Byte) As Short
 	
 	''' <summary>
 	''' Sets how far in pixels a list box scrolls horizontally. It has an effect only if the list

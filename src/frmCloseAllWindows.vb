@@ -50,7 +50,7 @@ Friend Class frmCloseAllWindows
         Dim vAppDataAW As String
         Dim vAppDataCommonAW As String
         Dim varLicenseDate As Object
-        Dim varPath As Object
+        Dim intFreeFileHandle As Integer
         Dim varRegKey As String
         Dim varRegName As String
         Dim varSetDate As String
@@ -127,9 +127,9 @@ Friend Class frmCloseAllWindows
             ' Probe by creating, finding and deleting a scratch file. The settings folder is a
             ' subfolder of the probed folder.
             strFileName = vAppDataAW & "\Sxk5x716xpz.txtX5"
-            varPath = FreeFile()
-            FileOpen(CInt(varPath), strFileName, OpenMode.Output)
-            FileClose(CInt(varPath))
+            intFreeFileHandle = FreeFile()
+            FileOpen(intFreeFileHandle, strFileName, OpenMode.Output)
+            FileClose(intFreeFileHandle)
 
 
             'Datei suchen
@@ -152,9 +152,9 @@ Friend Class frmCloseAllWindows
             If vAppDataCommonAW <> "" Then
 
                 strFileName = vAppDataCommonAW & "\Sxk5x716xpz.txtX5"
-                varPath = FreeFile()
-                FileOpen(CInt(varPath), strFileName, OpenMode.Output)
-                FileClose(CInt(varPath))
+                intFreeFileHandle = FreeFile()
+                FileOpen(intFreeFileHandle, strFileName, OpenMode.Output)
+                FileClose(intFreeFileHandle)
                 'Datei suchen
                 strFoundFile = Dir(strFileName, FileAttribute.Normal)
                 'Datei löschen
@@ -366,11 +366,11 @@ Friend Class frmCloseAllWindows
         cmd = "Write """ & My.Application.Info.DirectoryPath & "\CloseAllWindowsEN.doc"""
 
 
-        On Error GoTo errHandlerHelp48z7
+        On Error GoTo errHandlerHelp
         Shell(cmd, AppWinStyle.NormalFocus)
         On Error GoTo 0
         Exit Sub
-errHandlerHelp48z7:
+errHandlerHelp:
 
             Beep()
             On Error GoTo 0
@@ -433,7 +433,7 @@ errHandlerHelp48z7:
             vMOdHotInLoop = vMOdHotInLoop + 1
             'Diese Abfrage dient als Abbruchkriterium der Schleife
             If arrGLObTextHotKeys(3, vMOdHotInLoop) = "" Then Exit Do
-            'Diese Abfrage testen, ob es den vom Nutzer gedrückten Buchstaben in der Ger60Datei gibt
+            'Diese Abfrage testen, ob es den vom Nutzer gedrückten Buchstaben in der TextHotKeys-Datei gibt
             vKeyCode = sArgs.KeyCode
             With frmHotkeys
                 ' The key name is turned into a key code by frmHotkeys before the comparison, and
