@@ -228,6 +228,7 @@ ErrorMeldung:
         Dim intTab, intZ As Short
         Dim svMacroHotKeysTextFile, svTyp, memtext, vImText As String
         Dim vImZeichen, vAktZeile, vImTextPos As Integer
+        Dim asFields() As String
 
         ' Rebuilt on every call, so rows from an earlier load never survive. Row n holds the nth
         ' line of the file (empty lines still use up an index), and row 0 is never filled.
@@ -252,9 +253,10 @@ ErrorMeldung:
                 If vImText <> "" Then
                     ' Modifier bits from the first three fields: SHIFT = 1, CTRL = 2, ALT = 4,
                     ' stored with Str, so CTRL+ALT gives " 6".
-                    If Split(vImText, vbTab)(0) = "CTRL" Then intZ = intZ + 2
-                    If Split(vImText, vbTab)(1) = "SHIFT" Then intZ = intZ + 1
-                    If Split(vImText, vbTab)(2) = "ALT" Then intZ = intZ + 4
+                    asFields = Split(vImText, vbTab)
+                    If asFields(0) = "CTRL" Then intZ = intZ + 2
+                    If asFields(1) = "SHIFT" Then intZ = intZ + 1
+                    If asFields(2) = "ALT" Then intZ = intZ + 4
                     ' After this loop vImZeichen is the position of the fourth tab. Everything
                     ' after it is the text to type.
                     For intTab = 1 To 4
